@@ -8,9 +8,11 @@ Public Class Form1Tests
     Public Sub New()
         form.Show()
         WaitFor(Function() form.estado.Text.StartsWith("Estado IP actual"))
+        Settle()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Settle()
         form.Dispose()
     End Sub
 
@@ -22,13 +24,18 @@ Public Class Form1Tests
         Process.Start("cmd", "/c ""ipconfig /" & verb & """").WaitForExit()
     End Sub
 
+    ' Pumps no messages: under Mono a paint may fail while the form's own threads change the status.
     Private Sub WaitFor(done As Func(Of Boolean))
         Dim limit = DateTime.Now.AddSeconds(10)
         While Not done() AndAlso DateTime.Now < limit
-            Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
         Assert.True(done(), "status: " & form.estado.Text)
+    End Sub
+
+    ' The form's threads go on for a moment after they set the status (obtener_IP stores the address after it).
+    Private Shared Sub Settle()
+        Threading.Thread.Sleep(200)
     End Sub
 
     Private Shared Sub Raise(control As Object, handler As String, e As EventArgs)
