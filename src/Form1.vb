@@ -8,9 +8,14 @@ Public Class Form1
     Private mThreadFic As Threading.Thread
     Private mProcesarFic As Form1
 
+    ' Los hilos muestran el estado desde el hilo de la ventana.
+    Private Sub mostrar_estado(ByVal texto As String)
+        Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(Sub() estado.Text = texto))
+    End Sub
+
     Private Sub mostrar_ip_boton()
         Try
-            estado.Text = "Obteniendo IP de interfaz exterior..."
+            mostrar_estado("Obteniendo IP de interfaz exterior...")
 
             Dim strURL As String      ' Declaración de varibables
             Dim strHTML As String
@@ -38,7 +43,7 @@ Public Class Form1
             Catch ex As Exception
                 ' En caso de petición fracasada al
                 ' servidor, se advierte del fallo.
-                estado.Text = "No puedo conectar."
+                mostrar_estado("No puedo conectar.")
                 Exit Sub
             End Try
 
@@ -53,7 +58,7 @@ Public Class Form1
             ' Nos lo da en ingles, lo cambiamos.
             strHTML = strHTML.Replace("Current IP Address", "IP actual ").ToString
 
-            estado.Text = "Estado " & strHTML
+            mostrar_estado("Estado " & strHTML)
             strHTML = strHTML.Replace("IP actual ", "")
             strHTML = strHTML.Trim
             strHTML = strHTML.Replace(":", "").Trim
@@ -64,7 +69,7 @@ Public Class Form1
                 ipanterior = ipanterior.Replace(":", "").Trim
             End If
             If ipanterior = strHTML Then
-                estado.Text = "La IP sigue siendo la misma."
+                mostrar_estado("La IP sigue siendo la misma.")
             End If
 
             ipanterior = strHTML
@@ -134,6 +139,7 @@ Public Class Form1
             iparelease.CreateNoWindow = True
             processStart.StartInfo = iparelease
             processStart.Start()
+            processStart.WaitForExit()
 
             estado.Text = "Liberando interfaz ..."
 
@@ -144,6 +150,7 @@ Public Class Form1
             processStart2.StartInfo = ipflush
 
             processStart2.Start()
+            processStart2.WaitForExit()
             estado.Text = "Liberando interfaz ..."
 
             If CheckBox1.Checked = True Then
@@ -160,6 +167,7 @@ Public Class Form1
             iprenew.CreateNoWindow = True
             processStart4.StartInfo = iprenew
             processStart4.Start()
+            processStart4.WaitForExit()
 
             estado.Text = "Interfaz renovada. Pulsa el botón para mostrar la nueva"
 
@@ -189,6 +197,7 @@ Public Class Form1
             iprenew.CreateNoWindow = True
             processRenew.StartInfo = iprenew
             processRenew.Start()
+            processRenew.WaitForExit()
 
 
             'Una vez realizado el ipconfig /renew
@@ -198,6 +207,7 @@ Public Class Form1
             ipflush.CreateNoWindow = True
             processFlush.StartInfo = ipflush
             processFlush.Start()
+            processFlush.WaitForExit()
 
 
             estado.Text = "Interfaz reparada."
@@ -208,7 +218,7 @@ Public Class Form1
 
     Private Sub obtener_IP()
         Try
-            estado.Text = "Obteniendo IP de interfaz exterior..."
+            mostrar_estado("Obteniendo IP de interfaz exterior...")
 
             'Declaración de variables
             Dim strURL As String
@@ -229,7 +239,7 @@ Public Class Form1
             Try
                 myStream = myWebClient.OpenRead(strURL)
             Catch ex As Exception
-                estado.Text = "No puedo conectar."
+                mostrar_estado("No puedo conectar.")
                 Exit Sub
             End Try
 
@@ -243,7 +253,7 @@ Public Class Form1
             strHTML = strHTML.Replace("Current IP Address", "IP actual ").ToString
             strHTML = strHTML.Trim
 
-            estado.Text = "Estado " & strHTML
+            mostrar_estado("Estado " & strHTML)
             strHTML = strHTML.Replace("IP actual ", "")
             ipanterior = strHTML
 

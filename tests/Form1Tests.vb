@@ -24,10 +24,11 @@ Public Class Form1Tests
         Process.Start("cmd", "/c ""ipconfig /" & verb & """").WaitForExit()
     End Sub
 
-    ' Pumps no messages: under Mono a paint may fail while the form's own threads change the status.
+    ' Pumps the messages by which the form's own threads show the status.
     Private Sub WaitFor(done As Func(Of Boolean))
         Dim limit = DateTime.Now.AddSeconds(10)
         While Not done() AndAlso DateTime.Now < limit
+            Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
         Assert.True(done(), "status: " & form.estado.Text)
@@ -49,12 +50,15 @@ Public Class Form1Tests
 
     <Fact>
     Sub ShowIpReadsTheNewAddressThenSaysItIsTheSame()
+        Dim fromOtherThread = False
+        AddHandler form.estado.TextChanged, Sub() fromOtherThread = fromOtherThread Or form.InvokeRequired
         Ipconfig("release")
         Ipconfig("renew")
         form.Button1.PerformClick()
         WaitFor(Function() form.estado.Text = "Estado IP actual : " & Lease())
         form.Button1.PerformClick()
         WaitFor(Function() form.estado.Text = "La IP sigue siendo la misma.")
+        Assert.False(fromOtherThread, "the status was set from another thread")
     End Sub
 
     <Fact>
@@ -74,7 +78,6 @@ Public Class Form1Tests
         form.Button2.PerformClick()
         Assert.Equal("Interfaz renovada. Pulsa el botón para mostrar la nueva", form.estado.Text)
         Assert.Equal("IP anterior:  " & before, form.Text)
-        Ipconfig("flushdns") ' starts after the three calls, so it ends after them
         Assert.NotEqual(before, Lease())
         Assert.NotEqual("", Lease())
     End Sub
@@ -84,7 +87,6 @@ Public Class Form1Tests
         Dim before = Lease()
         form.Button3.PerformClick()
         Assert.Equal("Interfaz reparada.", form.estado.Text)
-        Ipconfig("flushdns")
         Assert.Equal(before, Lease())
     End Sub
 
@@ -98,7 +100,6 @@ Public Class Form1Tests
         Dim before = Lease()
         Raise(form.Timer1, "OnTick", EventArgs.Empty)
         Assert.Equal("Interfaz renovada. Pulsa el botón para mostrar la nueva", form.estado.Text)
-        Ipconfig("flushdns")
         Assert.NotEqual(before, Lease())
         form.CheckBox2.Checked = False
         Assert.False(form.Timer1.Enabled)
