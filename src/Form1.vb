@@ -54,9 +54,9 @@ Public Class Form1
             myStream.Close()
             sr.Close()
 
-            strHTML = strHTML.Replace("<html><head><title>Current IP Check</title></head><body>", "").Replace("</body></html>", "").ToString
+            strHTML = strHTML.Replace("<html><head><title>Current IP Check</title></head><body>", "").Replace("</body></html>", "")
             ' Nos lo da en ingles, lo cambiamos.
-            strHTML = strHTML.Replace("Current IP Address", "IP actual ").ToString
+            strHTML = strHTML.Replace("Current IP Address", "IP actual ")
 
             mostrar_estado("Estado " & strHTML)
             strHTML = strHTML.Replace("IP actual ", "")
@@ -74,7 +74,7 @@ Public Class Form1
 
             ipanterior = strHTML
 
-            ipanterior = strHTML.Replace("Current IP Address", "").ToString
+            ipanterior = strHTML.Replace("Current IP Address", "")
             ipanterior = ipanterior.Trim
         Catch
         End Try
@@ -249,15 +249,15 @@ Public Class Form1
             myStream.Close()
             sr.Close()
 
-            strHTML = strHTML.Replace("<html><head><title>Current IP Check</title></head><body>", "").Replace("</body></html>", "").ToString
-            strHTML = strHTML.Replace("Current IP Address", "IP actual ").ToString
+            strHTML = strHTML.Replace("<html><head><title>Current IP Check</title></head><body>", "").Replace("</body></html>", "")
+            strHTML = strHTML.Replace("Current IP Address", "IP actual ")
             strHTML = strHTML.Trim
 
             mostrar_estado("Estado " & strHTML)
             strHTML = strHTML.Replace("IP actual ", "")
             ipanterior = strHTML
 
-            ipanterior = strHTML.Replace("Current IP Address", "").ToString
+            ipanterior = strHTML.Replace("Current IP Address", "")
             ipanterior = ipanterior.Trim
         Catch
         End Try
