@@ -283,7 +283,7 @@ Public Class Form1
         Try
             Timer1.Interval = CInt(TextBox1.Text) * 60000
 
-            estado.Text = " Intervalo programado cada: " & CStr(Timer1.Interval / 60000) & " minuto/s"
+            estado.Text = " Intervalo programado cada: " & Timer1.Interval / 60000 & " minuto/s"
         Catch
         End Try
     End Sub
