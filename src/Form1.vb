@@ -106,8 +106,8 @@ Public Class Form1
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Me.LinkLabel1.Links.Item(LinkLabel1.Links.IndexOf(e.Link)).Visited = True
-        LinkLabel1.Links.Item(0).LinkData = "www.renovador.example"
+        Me.LinkLabel1.Links(LinkLabel1.Links.IndexOf(e.Link)).Visited = True
+        LinkLabel1.Links(0).LinkData = "www.renovador.example"
         Dim target As String = CStr(e.Link.LinkData)
         If target IsNot Nothing AndAlso target.StartsWith("www") Then
             System.Diagnostics.Process.Start(target)
